@@ -1,0 +1,75 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class myFormMessageOk
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(myFormMessageOk))
+        Me.myButtonOk = New System.Windows.Forms.Button()
+        Me.myLabel = New System.Windows.Forms.Label()
+        Me.SuspendLayout()
+        '
+        'myButtonOk
+        '
+        Me.myButtonOk.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.myButtonOk.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.myButtonOk.Font = New System.Drawing.Font("Segoe UI", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.myButtonOk.Location = New System.Drawing.Point(104, 74)
+        Me.myButtonOk.Name = "myButtonOk"
+        Me.myButtonOk.Size = New System.Drawing.Size(100, 60)
+        Me.myButtonOk.TabIndex = 0
+        Me.myButtonOk.Text = "OK"
+        Me.myButtonOk.UseVisualStyleBackColor = True
+        '
+        'myLabel
+        '
+        Me.myLabel.AutoSize = True
+        Me.myLabel.Location = New System.Drawing.Point(12, 9)
+        Me.myLabel.Name = "myLabel"
+        Me.myLabel.Size = New System.Drawing.Size(38, 21)
+        Me.myLabel.TabIndex = 1
+        Me.myLabel.Text = "Text"
+        '
+        'myFormMessageOk
+        '
+        Me.AcceptButton = Me.myButtonOk
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(9.0!, 21.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.ClientSize = New System.Drawing.Size(264, 141)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.myLabel)
+        Me.Controls.Add(Me.myButtonOk)
+        Me.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Margin = New System.Windows.Forms.Padding(4, 6, 4, 6)
+        Me.Name = "myFormMessageOk"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.Text = "FileConnect / messege"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents myButtonOk As System.Windows.Forms.Button
+    Friend WithEvents myLabel As System.Windows.Forms.Label
+End Class
