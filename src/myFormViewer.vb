@@ -971,6 +971,10 @@ Public Class myFormViewer
         End If
     End Sub
 
+    Private Sub myFormViewer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mousePoint = New Point(e.X, e.Y)
+    End Sub
+
     Private Sub myFormViewer_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
             Handles MyBase.MouseMove, myTextBoxView.MouseMove
         ' While the left button is held, the window moves by the cursor's offset from mousePoint.
