@@ -799,6 +799,7 @@ READ_RETRY_poin_2:
             For i = myListInfoInt(1) - 1 To 0 Step -1
                 myListBox_FileList.Items.RemoveAt(myListBox_FileList.SelectedIndices(i))
             Next
+            Refresh_myFilesInfo()
             myListBoxSelectNone()
         End If
 
