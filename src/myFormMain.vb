@@ -1248,6 +1248,9 @@ READ_RETRY_poin_2:
             myFormMessageOk.Close()
             myFormMessageOk.Dispose()
             myClose()
+            ' The handlers that called this would refresh again and report again; the program
+            ' ends here instead.
+            End
         End Try
         '// The duplicate file count
         For i = 0 To myListInfoInt(0) - 1
