@@ -38,8 +38,9 @@ Public Class myFormInformationConnect
 
         End If
 
-        ' Show does not wait for the user, so this returns the form's DialogResult as it is when
-        ' the method returns.
+        ' Show does not wait for the user. Pending messages are handled here, so the text is
+        ' painted and a Cancel pressed since the last update is in DialogResult.
+        System.Windows.Forms.Application.DoEvents()
         Return DialogResult
 
     End Function
