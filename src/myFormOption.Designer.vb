@@ -207,7 +207,6 @@ Partial Class myFormOption
         '
         'myButtonOk
         '
-        Me.myButtonOk.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.myButtonOk.Font = New System.Drawing.Font("Segoe UI", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.myButtonOk.Location = New System.Drawing.Point(363, 386)
         Me.myButtonOk.Margin = New System.Windows.Forms.Padding(4, 6, 4, 6)

@@ -605,7 +605,7 @@ Public Class myFormOption
     End Sub
     'OK--------------------------------------------------------------------------------------------------------------------------------------
     Private Sub myButtonOk_Click(sender As Object, e As EventArgs) Handles myButtonOk.Click
-        ' OK has DialogResult.OK, so the form closes after this handler unless FormClosing
+        ' The form is closed with DialogResult.OK at the end of this handler unless FormClosing
         ' cancels. An invalid coordinate returns "error" here and keeps the dialog open.
         myErrorCheck = myFormOption_Get()
         Dim bool As Boolean = False
@@ -635,6 +635,9 @@ Public Class myFormOption
         ' Refreshes the controls because the dialog may stay open after a rollback or an invalid
         ' entry.
         Call myFormOption_Set()
+        ' Set here rather than on the button, where Mono would close the dialog before this
+        ' handler had run.
+        Me.DialogResult = DialogResult.OK
     End Sub
     'キャンセル------------------------------------------------------------------------------------------------------------------------------
     Private Sub myButtonCancel_Click(sender As Object, e As EventArgs) Handles myButtonCancel.Click
