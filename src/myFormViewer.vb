@@ -54,6 +54,8 @@ Public Class myFormViewer
         ' surface is treated alike.
         AddHandler MyBase.MouseDown, AddressOf myFormViewer_MouseDown
         AddHandler myTextBoxView.MouseDown, AddressOf myFormViewer_MouseDown
+        ' An empty menu of its own keeps the text box from showing a default one on a right click.
+        myTextBoxView.ContextMenu = New ContextMenu()
     End Sub
 
     Private Sub myFormViewer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -1052,7 +1054,8 @@ Public Class myFormViewer
     End Sub
 
     Private Sub myRightMouseButton(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
-                Handles MyBase.MouseDown, myTextBoxView.MouseDown
+                Handles MyBase.MouseUp, myTextBoxView.MouseUp
+        ' The menu opens on the release, so the press that activates the viewer can't close it.
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' Capture is released before the menu request, so the control doesn't keep mouse input
             ' afterwards.

@@ -106,9 +106,8 @@ Friend NotInheritable Class App
     ''' <summary>Clicks an item of a menu strip with the pointer.</summary>
     Public Sub ClickItem(menu As ToolStrip, name As String)
         Dim box = Ask(Function() menu.Items(name).Bounds)
-        Dim x = box.Left + box.Width \ 2, y = box.Top + box.Height \ 2
-        Mouse(menu, "MouseMove", MouseButtons.None, x, y)
-        Mouse(menu, "MouseUp", MouseButtons.Left, x, y)
+        Input.MoveTo(OnScreen(menu, box.Left + box.Width \ 2, box.Top + box.Height \ 2))
+        Input.Click(1)
     End Sub
 
     ''' <summary>Reads a modal message (OK, Cancel or Yes/No window), answers it, returns its text.</summary>

@@ -34,16 +34,26 @@ Public Class ViewerTests
         End Using
     End Sub
 
-    <Fact>
+    ''' <summary>Needs a window manager: the Viewer is activated by the right click itself.</summary>
+    <Fact, Trait("Needs", "WindowManager")>
     Public Sub Viewer_RightClickMenu_RereadsThePreviewInTheChosenEncoding()
         Using t As New TempFolder(), app As New App(App.Setting("Viewer_On=ON"))
-            Dim japanese = t.File("sj.txt")
-            File.WriteAllBytes(japanese, Text.Encoding.GetEncoding("shift_jis").GetBytes("日本語" & vbCrLf))
-            app.AddFiles(japanese)
-            Assert.NotEqual("sj.txt|日本語" & vbCrLf, Shown(app))
-            app.Mouse(app.Viewer.myTextBoxView, "MouseDown", MouseButtons.Right, 5, 5)
-            app.ClickItem(app.Main.ContextMenuStrip1, "myEncShiftJis")
-            Assert.Equal("sj.txt|日本語" & vbCrLf, Shown(app))
+            Dim wide = t.File("u16.txt")
+            File.WriteAllBytes(wide, Text.Encoding.BigEndianUnicode.GetBytes("日本語" & vbCrLf))
+            app.AddFiles(wide, t.File("b.txt", "b"))
+            ' The pointer picks the file in the list, then right-clicks the Viewer's text.
+            Input.MoveTo(app.OnScreen(app.Main.myListBox_FileList, 20, 5))
+            Input.Click(1)
+            Assert.StartsWith("u16.txt|", Shown(app))
+            Assert.NotEqual("u16.txt|日本語" & vbCrLf, Shown(app))
+            Input.MoveTo(app.OnScreen(app.Viewer.myTextBoxView, 50, 50))
+            Input.Button(3, True)
+            Input.Button(3, False)
+            Dim menu = app.Main.ContextMenuStrip1
+            Assert.True(app.Ask(Function() menu.Visible))
+            ' A menu of the text box's own would lie on top of it and take this click.
+            app.ClickItem(menu, "myEncUtf16NoBom")
+            Assert.Equal("u16.txt|日本語" & vbCrLf, Shown(app))
         End Using
     End Sub
 
