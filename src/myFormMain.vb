@@ -1799,6 +1799,14 @@ READ_RETRY_poin_2:
 
     End Sub
     '// ===== ===== ===== ===== ===== ===== =====
+    '// The row height follows the list's font
+    '// ===== ===== ===== ===== ===== ===== =====
+    Private Sub myListBox_FileList_FontChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles myListBox_FileList.FontChanged
+        ' Windows sizes the rows from the font; Mono keeps the designer's ItemHeight, so the rows
+        ' are sized here, before the list repaints.
+        myListBox_FileList.ItemHeight = myListBox_FileList.Font.Height
+    End Sub
+    '// ===== ===== ===== ===== ===== ===== =====
     '// ContextMenu-Selection button is pressed
     '// ===== ===== ===== ===== ===== ===== =====
     Public Sub myFormViewer_RightMouseButton(ByVal p As System.Drawing.Point)

@@ -134,6 +134,9 @@ Public Class myFormViewer
         Set(ByVal value As Integer)
             ' This always rebuilds the font as regular Segoe UI at the given size and applies no
             ' limit. Only the wheel handler keeps sizes between 8 and 24.
+            ' Mono sets a multiline text box back to the last height given to it (its designer
+            ' height) when the font changes; giving it its present height keeps it filling the window.
+            myTextBoxView.Height = myTextBoxView.Height
             myTextBoxView.Font = New System.Drawing.Font("Segoe UI", value, System.Drawing.FontStyle.Regular)
         End Set
     End Property
@@ -969,7 +972,7 @@ Public Class myFormViewer
             ElseIf e.Delta <= -100 Then
                 If myFontSize > 8 Then myFontSize = myFontSize - 1
             End If
-            myTextBoxView.Font = New System.Drawing.Font("Segoe UI", myFontSize, System.Drawing.FontStyle.Regular)
+            FontSize = myFontSize
         End If
     End Sub
 

@@ -135,14 +135,21 @@ Public Class ViewerTests
             Dim list = app.Main.myListBox_FileList
             Wheel(app, list, 120)
             Assert.Equal(12, app.Ask(Function() list.Font.Size))
+            ' The key goes to the window under the pointer where no window manager gives the focus.
+            Input.MoveTo(app.OnScreen(list, 10, 10))
             Input.Ctrl(True)
             Try
                 Wheel(app, list, 120)
                 Assert.Equal(13, app.Ask(Function() list.Font.Size))
                 Wheel(app, list, 120, 20)
                 Assert.Equal(24, app.Ask(Function() list.Font.Size))
-                Wheel(app, app.Viewer, -120, 10)
-                Assert.Equal(8, app.Ask(Function() app.Viewer.FontSize))
+                Assert.InRange(app.Ask(Function() list.ItemHeight), app.Ask(Function() list.Font.Height), Integer.MaxValue)
+                Dim v = app.Viewer
+                Wheel(app, v, -120, 10)
+                Assert.Equal(8, app.Ask(Function() v.FontSize))
+                ' The text still fills the Viewer above its status strip.
+                Assert.Equal(app.Ask(Function() New Drawing.Size(v.ClientSize.Width, v.ClientSize.Height - v.StatusStrip1.Height)),
+                             app.Ask(Function() v.myTextBoxView.Size))
             Finally
                 Input.Ctrl(False)
             End Try
@@ -156,6 +163,7 @@ Public Class ViewerTests
             app.Act(Sub()
                         main.Size = New Drawing.Size(1000, 600)
                         main.myListBox_FileList.Font = New Drawing.Font(main.myListBox_FileList.Font.Name, 20)
+                        main.myListBox_FileList.ItemHeight = main.myListBox_FileList.Font.Height
                         app.Viewer.FontSize = 20
                     End Sub)
             Input.MoveTo(app.OnScreen(main.myPanelDrag, 150, 250))
@@ -163,6 +171,7 @@ Public Class ViewerTests
             Input.Click(1)
             Assert.Equal(main.MinimumSize, app.Ask(Function() main.Size))
             Assert.Equal(12, app.Ask(Function() main.myListBox_FileList.Font.Size))
+            Assert.Equal(app.Ask(Function() main.myListBox_FileList.Font.Height), app.Ask(Function() main.myListBox_FileList.ItemHeight))
             Assert.Equal(12, app.Ask(Function() app.Viewer.FontSize))
             Assert.Equal("Right", app.Ask(Function() app.Viewer.Attach))
         End Using
