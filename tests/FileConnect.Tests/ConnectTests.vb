@@ -71,9 +71,10 @@ Public Class ConnectTests
 
     ''' <summary>
     ''' The second source is a named pipe that this test feeds, so the Cancel is pressed while the
-    ''' copy is under way: it is queued before the pipe's first block arrives. The pipe is dropped
-    ''' onto the list, in a folder of its own, as the file dialogs would read it; the test holds it
-    ''' open from the start, so that the program's read waits for data instead of ending.
+    ''' copy is under way: once the progress window shows, before the pipe's first block arrives.
+    ''' The pipe is dropped onto the list, in a folder of its own, as the file dialogs would read
+    ''' it; the test holds it open from the start, so that the program's read waits for data
+    ''' instead of ending.
     ''' </summary>
     <Fact>
     Public Sub Connect_CancelledDuringTheCopy_DeletesThePartialFile_AndSaysSo()
@@ -84,7 +85,16 @@ Public Class ConnectTests
             Dim done As ManualResetEventSlim
             Using feed As New FileStream(pipe, FileMode.Open, FileAccess.ReadWrite)
                 done = Connect(app, Path.Combine(t.Path, "out.bin"))
-                app.Start(Sub() FileConnect.My.MyProject.Forms.myFormInformationConnect.myButtonCancel.PerformClick())
+                ' A click handled while the save dialog closes, before the progress window shows,
+                ' would be lost, so it then waits for the window.
+                app.Start(Sub()
+                              Dim progress = FileConnect.My.MyProject.Forms.myFormInformationConnect
+                              If progress.Visible Then
+                                  progress.myButtonCancel.PerformClick()
+                              Else
+                                  AddHandler progress.Shown, Sub() progress.myButtonCancel.PerformClick()
+                              End If
+                          End Sub)
                 feed.Write(New Byte(65535) {}, 0, 65536)
                 feed.Flush()
                 Assert.Equal("I was interrupted processing.", app.Answer("myFormMessageOk", "OK"))
