@@ -135,7 +135,8 @@ Public Class myFormViewer
             ' This always rebuilds the font as regular Segoe UI at the given size and applies no
             ' limit. Only the wheel handler keeps sizes between 8 and 24.
             ' Mono sets a multiline text box back to the last height given to it (its designer
-            ' height) when the font changes; giving it its present height keeps it filling the window.
+            ' height) when the font changes; giving it its present height keeps it filling the
+            ' window.
             myTextBoxView.Height = myTextBoxView.Height
             myTextBoxView.Font = New System.Drawing.Font("Segoe UI", value, System.Drawing.FontStyle.Regular)
         End Set
