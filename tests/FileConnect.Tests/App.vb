@@ -238,6 +238,10 @@ Friend NotInheritable Class Input
     End Function
     <DllImport("libX11.so.6")> Private Shared Function XFlush(display As IntPtr) As Integer
     End Function
+    <DllImport("libX11.so.6")> Private Shared Function XInternAtom(display As IntPtr, name As String, onlyIfExists As Boolean) As IntPtr
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XGetSelectionOwner(display As IntPtr, selection As IntPtr) As IntPtr
+    End Function
     <DllImport("libXtst.so.6")> Private Shared Function XTestFakeKeyEvent(display As IntPtr, keycode As UInteger, press As Boolean, delay As IntPtr) As Integer
     End Function
     <DllImport("libXtst.so.6")> Private Shared Function XTestFakeButtonEvent(display As IntPtr, button As UInteger, press As Boolean, delay As IntPtr) As Integer
@@ -246,6 +250,11 @@ Friend NotInheritable Class Input
     End Function
 
     Private Shared ReadOnly display As IntPtr = XOpenDisplay(IntPtr.Zero)
+
+    ''' <summary>A window manager owns the screen's WM_S0 selection while it runs.</summary>
+    Public Shared Function WindowManagerRuns() As Boolean
+        Return XGetSelectionOwner(display, XInternAtom(display, "WM_S0", False)) <> IntPtr.Zero
+    End Function
 
     Private Shared Sub Settle()
         XFlush(display)
@@ -281,6 +290,28 @@ Friend NotInheritable Class Input
         MoveTo(New Drawing.Point((from.X + [to].X) \ 2, (from.Y + [to].Y) \ 2))
         MoveTo([to])
         Button(1, False)
+    End Sub
+End Class
+
+''' <summary>
+''' A window manager (openbox) on the tests' display for one test, for a job that works as on a
+''' desktop only where a click activates the window it lands on. The other tests run without one.
+''' </summary>
+Friend NotInheritable Class WindowManager
+    Implements IDisposable
+    Private ReadOnly openbox As Process = Process.Start(New ProcessStartInfo("openbox") With {.UseShellExecute = False})
+
+    Sub New()
+        Dim until = DateTime.Now.AddSeconds(20)
+        While Not Input.WindowManagerRuns()
+            If openbox.HasExited OrElse DateTime.Now > until Then Throw New TimeoutException("openbox did not start")
+            Thread.Sleep(50)
+        End While
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        openbox.Kill()
+        openbox.WaitForExit()
     End Sub
 End Class
 

@@ -34,10 +34,10 @@ Public Class ViewerTests
         End Using
     End Sub
 
-    ''' <summary>Needs a window manager: the Viewer is activated by the right click itself.</summary>
-    <Fact, Trait("Needs", "WindowManager")>
+    ''' <summary>Under a window manager, where the right click itself activates the Viewer.</summary>
+    <Fact>
     Public Sub Viewer_RightClickMenu_RereadsThePreviewInTheChosenEncoding()
-        Using t As New TempFolder(), app As New App(App.Setting("Viewer_On=ON"))
+        Using wm As New WindowManager(), t As New TempFolder(), app As New App(App.Setting("Viewer_On=ON"))
             Dim wide = t.File("u16.txt")
             File.WriteAllBytes(wide, Text.Encoding.BigEndianUnicode.GetBytes("日本語" & vbCrLf))
             app.AddFiles(wide, t.File("b.txt", "b"))
