@@ -155,17 +155,20 @@ Public Class myFormOption
             '二次元配列の要素を反復処理
             Dim i, j As Integer
             ' On first run, every column is copied from the defaults and written out, so later
-            ' runs take the read path.
+            ' runs take the read path. They are also the snapshot that a failed write rolls back to.
             For i = 0 To mySettingStr.GetLength(0) - 1
                 For j = 0 To mySettingStr.GetLength(1) - 1
                     mySettingStr(i, j) = mySettingDefaultStr(i, j)
                 Next
             Next
+            Call mySettingRefuge()
             Call myXmlWriteSetting()
         Else
             ' Only column 1 of rows whose element name matches is overwritten. A row whose element
-            ' is missing, or is empty and so has no Text node, keeps Nothing instead of its
-            ' default.
+            ' is missing, or is empty and so has no Text node, keeps its default.
+            For i As Integer = 0 To mySettingStr.GetLength(0) - 1
+                mySettingStr(i, 1) = mySettingDefaultStr(i, 1)
+            Next
             Call myXmlReadSetting()
         End If
 

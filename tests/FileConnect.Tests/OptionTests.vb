@@ -108,6 +108,33 @@ Public Class OptionTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A value the file lacks (written by an older version, say), and every value when the file
+    ''' can't be written at the first start (a folder stands in its place), show as the default.
+    ''' </summary>
+    <Fact>
+    Public Sub Options_ShowTheDefault_ForAValueTheFileLacks_AndWhenTheFileCannotBeWritten()
+        Using app As New App(App.Setting("Main_Position_x=300").Replace("<ViewerWindow_Encode>0</ViewerWindow_Encode>", ""))
+            Dim done As ManualResetEventSlim = Nothing
+            Dim opt = OpenOptions(app, done)
+            Assert.Equal({"300", "System-Default"}, app.Ask(Function() {opt.myTextBoxMainStartX.Text, opt.myComboBox_Encode.Text}))
+            app.Press(opt, "Cancel")
+            App.Finish(done)
+            File.Delete(App.SettingFile)
+            Directory.CreateDirectory(App.SettingFile)
+            Try
+                done = app.Start(Sub() app.Main.myButton_Option.PerformClick())
+                Assert.StartsWith("I can not write to the setting file", app.Answer("myFormMessageOk", "OK"))
+                opt = DirectCast(app.WaitForm("myFormOption"), FileConnect.myFormOption)
+                Assert.Equal({"200", "System-Default"}, app.Ask(Function() {opt.myTextBoxMainStartX.Text, opt.myComboBox_Encode.Text}))
+                app.Press(opt, "Cancel")
+                App.Finish(done)
+            Finally
+                Directory.Delete(App.SettingFile)
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Language_ChosenInOptions_RelabelsTheMainWindow_TheDialog_AndTheMessages()
         Using t As New TempFolder(), app As New App()
