@@ -979,6 +979,16 @@ Public Class myFormViewer
 
     Private Sub myFormViewer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         mousePoint = New Point(e.X, e.Y)
+        ' A drag by the body raises no ResizeBegin, so its start is recorded here. The selection
+        ' stays, so a double-click still selects a word.
+        myMoveStartTop = Me.Top
+        myMoveStartBottom = Me.Bottom
+        myMoveStartLeft = Me.Left
+        myMoveStartRight = Me.Right
+        myMoveStartPositionX = PositionX
+        myMoveStartPositionY = PositionY
+        myMoveStartWidth = Me.Width
+        myMoveStartHeight = Me.Height
     End Sub
 
     Private Sub myFormViewer_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
@@ -1012,7 +1022,8 @@ Public Class myFormViewer
 
     ''' <summary>
     ''' This also handles ResizeEnd. Windows Forms raises ResizeBegin and ResizeEnd for title-bar
-    ''' moves as well as resizes, so the start snapshot covers both.
+    ''' moves as well as resizes, and MouseDown takes the start snapshot for a drag by the body, so
+    ''' it covers all three.
     ''' </summary>
     Private Sub myFormViewer_MouseUp(ByVal sender As Object, ByVal e As EventArgs) _
             Handles MyBase.MouseUp, MyBase.ResizeEnd, myTextBoxView.MouseUp

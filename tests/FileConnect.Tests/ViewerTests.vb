@@ -103,6 +103,11 @@ Public Class ViewerTests
             Input.Drag(grip, grip + New Drawing.Size(200, 150))
             Assert.Equal(viewerBefore + New Drawing.Size(200, 150), app.Ask(Function() v.Location))
             Assert.Equal("separate", app.Ask(Function() v.Attach))
+            ' Dropped 10 px off the main window, it snaps to it, its size kept.
+            Dim size = app.Ask(Function() v.Size)
+            Input.Drag(grip + New Drawing.Size(200, 150), grip + New Drawing.Size(10, 0))
+            Assert.Equal(app.Ask(Function() main.Right), app.Ask(Function() v.Left))
+            Assert.Equal(size, app.Ask(Function() v.Size))
         End Using
     End Sub
 
