@@ -698,10 +698,10 @@ READ_RETRY_poin_1:
                         Try
                             n_r = fs_r.Read(myByte_Read, 0, myByte_size)
                         Catch
-                            ' When a read throws, the same number of zero bytes from myByte_Skip
-                            ' is written and the source position moves past them. The output
-                            ' therefore still grows by exactly the source length. Example: with
-                            ' 3,000,000 bytes left, 3,000,000 zero bytes are written.
+                            ' A failed read is passed on: the caller deletes the partial file and
+                            ' reports the error, so no file with missing bytes is reported as
+                            ' joined. The zero-filling skip below is not reached.
+                            Throw
                             If fs_r.Length - fs_r.Position < myByte_size Then
                                 n_r = (fs_r.Length - fs_r.Position)
                             Else
@@ -752,6 +752,8 @@ READ_RETRY_poin_2:
                         Try
                             n_r = fs_r.Read(myByte_Read, 0, myByte_size)
                         Catch
+                            ' Passed on, as in the new-file branch above.
+                            Throw
                             If fs_r.Length - fs_r.Position < myByte_size Then
                                 n_r = (fs_r.Length - fs_r.Position)
                             Else

@@ -70,6 +70,23 @@ Public Class ConnectTests
     End Sub
 
     ''' <summary>
+    ''' A source that fails to read, as a bad sector or a dropped network file would (the memory
+    ''' file of a process fails at its first byte), stops the join with the error, and no file is
+    ''' left.
+    ''' </summary>
+    <Fact>
+    Public Sub Connect_WithASourceThatFailsToRead_ReportsTheError_AndLeavesNoFile()
+        Using t As New TempFolder(), app As New App()
+            app.Drop(t.File("a.bin", "a"), "/proc/self/mem")
+            Dim done = Connect(app, Path.Combine(t.Path, "out.bin"))
+            Assert.Equal("Exception handling", app.Answer("myFormMessageOk", "OK"))
+            Assert.Equal("I was interrupted processing.", app.Answer("myFormMessageOk", "OK"))
+            App.Finish(done)
+            Assert.True(NothingWritten(t))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' The second source is a named pipe that this test feeds, so the Cancel is pressed while the
     ''' copy is under way: once the progress window shows, before the pipe's first block arrives.
     ''' The pipe is dropped onto the list, in a folder of its own, as the file dialogs would read
