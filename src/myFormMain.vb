@@ -264,15 +264,15 @@ Public Class myFormMain
         ' Modify the display position to within the screen
         '--------------------------------------------------
         Dim myScreen As Screen = Screen.FromControl(Me)
-        ' Only the right and bottom edges are pulled back, measured against the screen's width and
-        ' height. Example: width 800 on a 1920-wide screen with Left 1500 gives Left 1120.
-        Dim screenWidth = myScreen.Bounds.Width
-        Dim screenHeight = myScreen.Bounds.Height
-        If Me.Left + Me.Width > screenWidth Then
-            Me.Left = screenWidth - Me.Width
+        ' Only the right and bottom edges are pulled back, to the screen's right and bottom edges.
+        ' Example: width 800 on a 1920-wide screen at 0 with Left 1500 gives Left 1120.
+        Dim screenRight = myScreen.Bounds.Right
+        Dim screenBottom = myScreen.Bounds.Bottom
+        If Me.Left + Me.Width > screenRight Then
+            Me.Left = screenRight - Me.Width
         End If
-        If Me.Top + Me.Height > screenHeight Then
-            Me.Top = screenHeight - Me.Height
+        If Me.Top + Me.Height > screenBottom Then
+            Me.Top = screenBottom - Me.Height
         End If
 
         '--------------------------------------------------
@@ -1341,7 +1341,7 @@ READ_RETRY_poin_2:
             For i = 0 To temp.Length - 1
                 '// Folder correlation
                 If myArgOpenFolder = "" Then
-                    If temp(i).Substring(0, 2) = "d/" Then
+                    If temp(i).StartsWith("d/") Then
                         ' A folder argument is kept only if it names an existing folder or file.
                         If myCheckExistFolder(temp(i).Substring(2, temp(i).Length - 2)) = "" Then
                             myArgOpenFolder = ""
@@ -1355,7 +1355,7 @@ READ_RETRY_poin_2:
 
                 '// File extensions-related
                 If myArgFileExtension = "" Then
-                    If temp(i).Substring(0, 2) = "e/" Then
+                    If temp(i).StartsWith("e/") Then
                         myArgFileExtension = temp(i).Substring(2, temp(i).Length - 2)
                     Else
                         myArgFileExtension = ""
@@ -1522,13 +1522,13 @@ READ_RETRY_poin_2:
 
         Refresh_myFilesInfo()
 
+        Dim myStreamReader As System.IO.StreamReader = Nothing
         Try
             ' With exactly one selected, (2) is that entry's index.
             If myListInfoInt(1) <> 1 Then
                 myTempRtn = ""
                 myTempStr = myTempRtn
             Else
-                Dim myStreamReader As System.IO.StreamReader = Nothing
                 myReadFile = myFilesInfoStr(myListInfoInt(2), 0)
                 myStreamReader = New System.IO.StreamReader(myReadFile, myEncode)
                 myContents = ""
@@ -1576,6 +1576,7 @@ READ_RETRY_poin_2:
         Catch ex As Exception
             '// 220:Failed to fetch the first row.
             myTempStr = ""
+            If myStreamReader IsNot Nothing Then myStreamReader.Dispose()
 
         End Try
 
