@@ -228,8 +228,8 @@ Friend NotInheritable Class App
 End Class
 
 ''' <summary>
-''' Real keyboard and pointer input through the X server's XTEST extension, for the jobs whose
-''' code reads the pointer or the keyboard state itself.
+''' Real keyboard and pointer input through the X server's XTEST extension, for the program's
+''' code that reads the pointer or the keyboard state itself.
 ''' </summary>
 Friend NotInheritable Class Input
     <DllImport("libX11.so.6")> Private Shared Function XOpenDisplay(name As IntPtr) As IntPtr
@@ -294,8 +294,9 @@ Friend NotInheritable Class Input
 End Class
 
 ''' <summary>
-''' A window manager (openbox) on the tests' display for one test, for a job that works as on a
-''' desktop only where a click activates the window it lands on. The other tests run without one.
+''' A window manager (openbox) on the tests' display for one test, for a feature that works as on
+''' a desktop only where a click activates the window it lands on. The other tests run without
+''' one.
 ''' </summary>
 Friend NotInheritable Class WindowManager
     Implements IDisposable

@@ -1,4 +1,4 @@
-''' <summary>Connect and the checks it makes before and while it joins the files (job 7).</summary>
+''' <summary>Connect and the checks it makes before and while it joins the files.</summary>
 Public Class ConnectTests
 
     Private Shared Function Connect(app As App, target As String) As ManualResetEventSlim

@@ -1,4 +1,4 @@
-''' <summary>Adding, removing, reordering and sorting the list (jobs 3 to 6).</summary>
+''' <summary>Adding, removing, reordering and sorting the list.</summary>
 Public Class ListTests
 
     <Fact>

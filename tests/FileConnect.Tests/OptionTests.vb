@@ -1,4 +1,4 @@
-''' <summary>The Option dialog and the language it sets (jobs 11 and 12).</summary>
+''' <summary>The Option dialog and the language it sets.</summary>
 Public Class OptionTests
 
     Private Shared Function OpenOptions(app As App, ByRef done As ManualResetEventSlim) As FileConnect.myFormOption

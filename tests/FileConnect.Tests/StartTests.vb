@@ -1,4 +1,4 @@
-''' <summary>Start, command line, Exit and a listed file lost from the disk (jobs 1, 2, 13, 15).</summary>
+''' <summary>Start, command line, Exit and a listed file lost from the disk.</summary>
 Public Class StartTests
 
     <Fact>
@@ -30,7 +30,7 @@ Public Class StartTests
 
     ''' <summary>
     ''' Runs this assembly's Main (below) in a child process with a command line of its own, for
-    ''' the jobs that read it or that end the process.
+    ''' the code that reads it and for the exit that ends the process.
     ''' </summary>
     Private Shared Function RunChild(arguments As String) As String()
         Dim start As New ProcessStartInfo("mono", """" & GetType(StartTests).Assembly.Location & """ " & arguments) With {

@@ -1,4 +1,4 @@
-''' <summary>The Viewer, its docking, zoom and reset, and dragging the windows (jobs 8, 9, 10, 14).</summary>
+''' <summary>The Viewer, its docking, zoom and reset, and dragging the windows.</summary>
 Public Class ViewerTests
 
     Private Shared Function Shown(app As App) As String
