@@ -2,7 +2,7 @@ Public Class myFormInformationConnect
     ''' <summary>
     ''' Owner must be set before this call. Nothing is shown when myPositionSet is False.
     ''' </summary>
-    Public Function myFormInfromationConnect(ByVal myMessage As String, ByVal myLeft As Integer, ByVal myTop As Integer, ByVal myPositionSet As Boolean) As DialogResult
+    Public Function myInformationConnect(ByVal myMessage As String, ByVal myLeft As Integer, ByVal myTop As Integer, ByVal myPositionSet As Boolean) As DialogResult
 
         ' ■ 表示内容設定
         myLabel.Text = myAddVbCrLf(myMessage)
@@ -74,7 +74,7 @@ Public Class myFormInformationConnect
     End Function
 
     ' ■ Mouse-move-event
-    Private Sub myFormInfromationConnect_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove, myLabel.MouseMove
+    Private Sub myFormInformationConnect_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove, myLabel.MouseMove
         If (e.Button And Windows.Forms.MouseButtons.Left) = Windows.Forms.MouseButtons.Left Then
             Me.Left += (e.X - mousePoint.X)
             Me.Top += (e.Y - mousePoint.Y)
@@ -83,7 +83,7 @@ Public Class myFormInformationConnect
 
     ' ■ Mouse-down-event
     Private mousePoint As Point
-    Private Sub myFormInfromationConnect_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown, myLabel.MouseDown
+    Private Sub myFormInformationConnect_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown, myLabel.MouseDown
         mousePoint = New Point(e.X, e.Y)
     End Sub
 

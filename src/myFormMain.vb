@@ -564,7 +564,7 @@ Public Class myFormMain
 
                     '// 3. FileConnect_Byte processing
                     myFormInformationConnect.Show(Me)
-                    myFormInformationConnect.myFormInfromationConnect("", CType(Me.Width / 2, Integer), CType(Me.Height / 2, Integer), True)
+                    myFormInformationConnect.myInformationConnect("", CType(Me.Width / 2, Integer), CType(Me.Height / 2, Integer), True)
                     For i = 0 To (myListInfoInt(0) - 1)
                         myWorkTemp = myFilesInfoStr(i, 0)
                         ' Argument order matters. The temporary path goes into the callee's
@@ -731,7 +731,7 @@ READ_RETRY_poin_1:
                         myStr = myMessage(3) + "vbCrLf" + myCounterNow.ToString + " / " + myCounterEnd.ToString + "vbCrLf" + System.IO.Path.GetFileName(myReadFile) + " => " + System.IO.Path.GetFileName(myNoteFile) + "vbCrLf" + myProgress.ToString(" 00") + " % ( " + myProgress_reader.ToString("#,0") + " " + myUnitLower + " / " + myProgress_writer.ToString("#,0") + " " + myUnitLower + " )"
                         ' myFlagInit is True only for the first block written in this call; the
                         ' append branch always passes False.
-                        myFormInformationConnect.myFormInfromationConnect(myStr, CType(Me.Width / 2, Integer), CType(Me.Height / 2, Integer), myFlagInit)
+                        myFormInformationConnect.myInformationConnect(myStr, CType(Me.Width / 2, Integer), CType(Me.Height / 2, Integer), myFlagInit)
                         myFlagInit = False
 
                         '//[Cancel] to processing
@@ -775,7 +775,7 @@ READ_RETRY_poin_2:
                         myProgress = CType((myProgress_reader / myProgress_writer) * 100, Integer)
                         myStr = myMessage(3) + "vbCrLf" + myCounterNow.ToString + " / " + myCounterEnd.ToString + "vbCrLf" + System.IO.Path.GetFileName(myReadFile) + " => " + System.IO.Path.GetFileName(myNoteFile) + "vbCrLf" + myProgress.ToString(" 00") + " % ( " + myProgress_reader.ToString("#,0") + " " + myUnitLower + " / " + myProgress_writer.ToString("#,0") + " " + myUnitLower + " )"
                         myFlagInit = False
-                        myFormInformationConnect.myFormInfromationConnect(myStr, CType(Me.Width / 2, Integer), CType(Me.Height / 2, Integer), myFlagInit)
+                        myFormInformationConnect.myInformationConnect(myStr, CType(Me.Width / 2, Integer), CType(Me.Height / 2, Integer), myFlagInit)
 
                         '//[Cancel] to processing
                         If myFormInformationConnect.DialogResult = DialogResult.Cancel Then
@@ -835,7 +835,7 @@ READ_RETRY_poin_2:
     '// ===== ===== ===== ===== ===== ===== =====
     '// Button Click "Up" Procedure
     '// ===== ===== ===== ===== ===== ===== =====
-    Private Sub myBUtton_Up_MouseDown(sender As System.Object, e As System.EventArgs) Handles myButton_Up.MouseDown
+    Private Sub myButton_Up_MouseDown(sender As System.Object, e As System.EventArgs) Handles myButton_Up.MouseDown
 
         ' Holding the button moves the selection once at once, waits 500 ms, then repeats every
         ' 100 ms through Timer1 until MouseUp. myProcessing is local and starts False on every
@@ -867,7 +867,7 @@ READ_RETRY_poin_2:
     '// ===== ===== ===== ===== ===== ===== =====
     '// Button Click "Down" Procedure
     '// ===== ===== ===== ===== ===== ===== =====
-    Private Sub myBUtton_Down_MouseDown(sender As System.Object, e As System.EventArgs) Handles myButton_Down.MouseDown
+    Private Sub myButton_Down_MouseDown(sender As System.Object, e As System.EventArgs) Handles myButton_Down.MouseDown
 
         ' Same sequence as the Up button, with Timer2 and myListItemDown.
         myUpDownState = True
@@ -978,8 +978,8 @@ READ_RETRY_poin_2:
             End If
 
             '// FileList Rearrangement (Creating List Up)
-            Dim rtn As Integer
-            Dim rtntext As String
+            Dim swapStatus As Integer
+            Dim swapText As String
             ' The handler is detached while items are swapped so no single swap reloads the
             ' viewer.
             RemoveHandler myListBox_FileList.SelectedIndexChanged, AddressOf myListBox_FileList_SelectedIndexChanged
@@ -992,13 +992,13 @@ READ_RETRY_poin_2:
                 Else    '(temp_Status(i + 1) = 1)
                     If temp_Status(i + 1) <> 0 Then     'anything processing(selected)
                         'exchange of internal order
-                        rtn = temp_Status(i + 0)
+                        swapStatus = temp_Status(i + 0)
                         temp_Status(i + 0) = temp_Status(i + 1)
-                        temp_Status(i + 1) = rtn
+                        temp_Status(i + 1) = swapStatus
                         'exchange of internal Filename
-                        rtntext = myListBox_FileList.Items(i + 0)
+                        swapText = myListBox_FileList.Items(i + 0)
                         myListBox_FileList.Items(i + 0) = myListBox_FileList.Items(i + 1)
-                        myListBox_FileList.Items(i + 1) = rtntext
+                        myListBox_FileList.Items(i + 1) = swapText
 
                     End If
                 End If
@@ -1062,8 +1062,8 @@ READ_RETRY_poin_2:
             End If
 
             '// FileList Rearrangement (Creating List Down)
-            Dim rtn As Integer
-            Dim rtntext As String
+            Dim swapStatus As Integer
+            Dim swapText As String
             RemoveHandler myListBox_FileList.SelectedIndexChanged, AddressOf myListBox_FileList_SelectedIndexChanged
             ' Walks upwards from the end so a run of selected items moves down as a block;
             ' temp_Status(count) is the spare slot.
@@ -1073,13 +1073,13 @@ READ_RETRY_poin_2:
                 Else    '(temp_Status(i) = 1)
                     If temp_Status(i - 1) <> 0 Then     'anything processing(selected)
                         'exchange of internal order
-                        rtn = temp_Status(i + 0)
+                        swapStatus = temp_Status(i + 0)
                         temp_Status(i + 0) = temp_Status(i - 1)
-                        temp_Status(i - 1) = rtn
+                        temp_Status(i - 1) = swapStatus
                         'exchange internal Filename
-                        rtntext = myListBox_FileList.Items(i + 0)
+                        swapText = myListBox_FileList.Items(i + 0)
                         myListBox_FileList.Items(i + 0) = myListBox_FileList.Items(i - 1)
-                        myListBox_FileList.Items(i - 1) = rtntext
+                        myListBox_FileList.Items(i - 1) = swapText
 
                     End If
                 End If
@@ -1369,11 +1369,11 @@ READ_RETRY_poin_2:
     '// ===== ===== ===== ===== ===== ===== =====
     Private Sub myButton_Option_Click(sender As System.Object, e As System.EventArgs) Handles myButton_Option.Click
 
-        Dim myAttensionTemp As String
+        Dim myViewerPositionSideTemp As String
 
         ' The side from before the dialog is kept so the viewer size is reset only when the side
         ' changed.
-        myAttensionTemp = myXmlViewerPositionSide
+        myViewerPositionSideTemp = myXmlViewerPositionSide
         myFormOption.ShowDialog(Me)
 
         If myFormOption.DialogResult = DialogResult.OK Then
@@ -1399,7 +1399,7 @@ READ_RETRY_poin_2:
             ' When you change the attach-side,
             ' you will be restored to the initial position-size.
             '-------------------------------------------------
-            If myXmlViewerPositionSide <> myAttensionTemp Then
+            If myXmlViewerPositionSide <> myViewerPositionSideTemp Then
                 myFormViewer.Width = myViewerSizeWidthDefault
                 myFormViewer.Height = myViewerSizeHeightDefault
             End If
@@ -1846,45 +1846,45 @@ READ_RETRY_poin_2:
     '// Making up of ContextMenu (addition)
     '// ===== ===== ===== ===== ===== ===== =====
     Private Sub myContextSetting()
-        Dim str1 As New ToolStripMenuItem
-        str1.Text = "System-Default"
-        str1.Name = "myEncDefault"
-        ContextMenuStrip1.Items.Add(str1)
+        Dim myMenuItem1 As New ToolStripMenuItem
+        myMenuItem1.Text = "System-Default"
+        myMenuItem1.Name = "myEncDefault"
+        ContextMenuStrip1.Items.Add(myMenuItem1)
 
-        Dim str2 As New ToolStripMenuItem
-        str2.Text = "shift-jis"
-        str2.Name = "myEncShiftJis"
-        ContextMenuStrip1.Items.Add(str2)
+        Dim myMenuItem2 As New ToolStripMenuItem
+        myMenuItem2.Text = "shift-jis"
+        myMenuItem2.Name = "myEncShiftJis"
+        ContextMenuStrip1.Items.Add(myMenuItem2)
 
-        Dim str3 As New ToolStripMenuItem
-        str3.Text = "euc-jp"
-        str3.Name = "myEncEucJp"
-        ContextMenuStrip1.Items.Add(str3)
+        Dim myMenuItem3 As New ToolStripMenuItem
+        myMenuItem3.Text = "euc-jp"
+        myMenuItem3.Name = "myEncEucJp"
+        ContextMenuStrip1.Items.Add(myMenuItem3)
 
-        Dim str4 As New ToolStripMenuItem
-        str4.Text = "utf-7"
-        str4.Name = "myEncUtf7"
-        ContextMenuStrip1.Items.Add(str4)
+        Dim myMenuItem4 As New ToolStripMenuItem
+        myMenuItem4.Text = "utf-7"
+        myMenuItem4.Name = "myEncUtf7"
+        ContextMenuStrip1.Items.Add(myMenuItem4)
 
-        Dim str5 As New ToolStripMenuItem
-        str5.Text = "utf-8"
-        str5.Name = "myEncUtf8NoBom"
-        ContextMenuStrip1.Items.Add(str5)
+        Dim myMenuItem5 As New ToolStripMenuItem
+        myMenuItem5.Text = "utf-8"
+        myMenuItem5.Name = "myEncUtf8NoBom"
+        ContextMenuStrip1.Items.Add(myMenuItem5)
 
-        Dim str6 As New ToolStripMenuItem
-        str6.Text = "utf-8[BOM]"
-        str6.Name = "myEncUtf8Bom"
-        ContextMenuStrip1.Items.Add(str6)
+        Dim myMenuItem6 As New ToolStripMenuItem
+        myMenuItem6.Text = "utf-8[BOM]"
+        myMenuItem6.Name = "myEncUtf8Bom"
+        ContextMenuStrip1.Items.Add(myMenuItem6)
 
-        Dim str7 As New ToolStripMenuItem
-        str7.Text = "utf-16"
-        str7.Name = "myEncUtf16NoBom"
-        ContextMenuStrip1.Items.Add(str7)
+        Dim myMenuItem7 As New ToolStripMenuItem
+        myMenuItem7.Text = "utf-16"
+        myMenuItem7.Name = "myEncUtf16NoBom"
+        ContextMenuStrip1.Items.Add(myMenuItem7)
 
-        Dim str8 As New ToolStripMenuItem
-        str8.Text = "utf-16[BOM]"
-        str8.Name = "myEncUtf16Bom"
-        ContextMenuStrip1.Items.Add(str8)
+        Dim myMenuItem8 As New ToolStripMenuItem
+        myMenuItem8.Text = "utf-16[BOM]"
+        myMenuItem8.Name = "myEncUtf16Bom"
+        ContextMenuStrip1.Items.Add(myMenuItem8)
 
     End Sub
     '// ===== ===== ===== ===== ===== ===== =====
