@@ -71,10 +71,6 @@ Public Class myFormMain
     'Flag
     Dim myUpDownState As Boolean = False
     Dim myFormViewerMoving As New Boolean
-    Dim myControl As Control
-    Dim myControlTemp1 As Control
-    Dim myControlTemp2 As Control
-    Dim myContorlStr As String = ""
     Dim myConnectProcessing As Boolean = False
     Dim myTimerContinue As Boolean = False
 
@@ -431,7 +427,6 @@ Public Class myFormMain
         ' Joins all listed files, in list order, into a new file; with zero or one entry nothing
         ' happens. Work goes into a temporary file that gets the chosen name only after every
         ' source was copied.
-        Dim myCounter As Integer
         Dim mySaveFileDialog As New SaveFileDialog()
         Dim myResult As DialogResult
         Dim myStatus_CancelButton As Boolean = False
@@ -440,12 +435,8 @@ Public Class myFormMain
         Dim myNewFile As String
         Dim myNoteFile As String
         Dim myWorkTemp As String
-        Dim myPathTemp As String
-        Dim mySizeFile As Long = 0
         Dim mySizeTotal As Long = 0
-        Dim myPathRoot As String
         Dim myAvailableFreeSpace As System.IO.DriveInfo
-        Dim myDriveFreeSpace As Long
 
         Refresh_myFilesInfo()
 
@@ -945,7 +936,6 @@ READ_RETRY_poin_2:
         Dim i As Integer
         Dim j As Integer
 
-        Dim temp(,) As String = New String(1, 1) {}
         Dim temp_Status(1) As Integer
 
         '// refresh myFilesInfo-Array
@@ -957,14 +947,12 @@ READ_RETRY_poin_2:
             If myListInfoInt(0) = 0 Then
                 Exit Sub
             End If
-            ReDim temp(myListInfoInt(0), 1)
             ' One spare slot past the last item, so temp_Status(i + 1) at the last index reads 0.
             ReDim temp_Status(myListInfoInt(0))
 
             '// [list status save]
-            '// FileList save to temp-array
+            '// Selection save to temp-array
             For i = 0 To myListInfoInt(0) - 1
-                temp(i, 0) = myListBox_FileList.Items(i)
                 If myListBox_FileList.GetSelected(i) = True Then
                     temp_Status(i) = 1
                 Else
@@ -1030,7 +1018,6 @@ READ_RETRY_poin_2:
         Dim i As Integer
         Dim j As Integer
 
-        Dim temp(,) As String = New String(1, 1) {}
         Dim temp_Status(1) As Integer
 
         '// refresh myFilesInfo-Array
@@ -1042,13 +1029,11 @@ READ_RETRY_poin_2:
             If myListInfoInt(0) = 0 Then
                 Exit Sub
             End If
-            ReDim temp(myListInfoInt(0), 1)
             ReDim temp_Status(myListInfoInt(0))
 
             '// [list status save]
-            '// FileList save to temp-array
+            '// Selection save to temp-array
             For i = 0 To myListInfoInt(0) - 1
-                temp(i, 0) = myListBox_FileList.Items(i)
                 If myListBox_FileList.GetSelected(i) = True Then
                     temp_Status(i) = 1
                 Else
@@ -1163,8 +1148,6 @@ READ_RETRY_poin_2:
     '// listBox setting
     '// ===== ===== ===== ===== ===== ===== =====
     Private Sub myListBoxSelectNone()
-        Dim myCounter As Integer
-
         ' Item 0 is selected and then unselected so a selection change is raised even when nothing
         ' was selected. That change updates the viewer and the buttons.
         myListBox_FileList.SelectedIndex = -1

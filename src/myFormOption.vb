@@ -445,7 +445,6 @@ Public Class myFormOption
             Call myFormOption_Reset()
             Exit Sub
         End Try
-        Dim stringWriter As New System.IO.StringWriter()
         Try
             'ドキュメントを作成する
             'Xmlの開始

@@ -29,16 +29,6 @@ Public Class myFormViewer
     Private myMoveEndPositionY As Integer
     Private mousePoint As Point
 
-    Private _Title As String
-    Private _Contents As String
-    Private _FontSize As String
-    Private _PositionX As Integer
-    Private _PositionY As Integer
-    Private _RangeLeft As Integer
-    Private _RangeRight As Integer
-    Private _RangeTop As Integer
-    Private _RangeBottom As Integer
-
     Private _PositionAbs As Boolean = True
     Private _Attach As String = ""
     Private _BoundalyMoveTop As Boolean = False
@@ -77,8 +67,7 @@ Public Class myFormViewer
     ''' <summary>タイトルの取得と設定を行います。</summary>
     Public Property Title() As String
         Get
-            _Title = Me.Text
-            Return _Title
+            Return Me.Text
         End Get
         Set(ByVal value As String)
             Me.Text = value
@@ -89,8 +78,7 @@ Public Class myFormViewer
     Public Property Contents() As String
         Get
             ' 現在表示されているテキストを取得します。
-            _Contents = myTextBoxView.Text
-            Return _Contents
+            Return myTextBoxView.Text
         End Get
         Set(ByVal value As String)
             ' テキストを上書き表示します。
@@ -126,10 +114,8 @@ Public Class myFormViewer
     ''' <summary>テキストのフォントサイズを取得と設定を行います。</summary>
     Public Property FontSize() As Integer
         Get
-            ' Font.Size is converted to text and back. A size of 10.5 becomes "10.5", and CInt
-            ' rounds that half to even, giving 10.
-            _FontSize = myTextBoxView.Font.Size
-            Return CInt(_FontSize)
+            ' CInt rounds a half to even, so a size of 10.5 gives 10.
+            Return CInt(myTextBoxView.Font.Size)
         End Get
         Set(ByVal value As Integer)
             ' This always rebuilds the font as regular Segoe UI at the given size and applies no
@@ -167,8 +153,7 @@ Public Class myFormViewer
         Get
             ' Offsets are relative to the owner's top-left corner. Example: owner Left 100, viewer
             ' Left 400 gives 300. Every property that reads Owner needs an owner assigned.
-            _PositionX = Me.Left - Owner.Left
-            Return _PositionX
+            Return Me.Left - Owner.Left
         End Get
         Set(ByVal value As Integer)
             ' Setting either coordinate also stores it as the last end offset, and refreshes
@@ -183,8 +168,7 @@ Public Class myFormViewer
     ''' <summary>コントロールの Y 座標を表します。</summary>
     Public Property PositionY() As Integer
         Get
-            _PositionY = Me.Top - Owner.Top
-            Return _PositionY
+            Return Me.Top - Owner.Top
         End Get
         Set(ByVal value As Integer)
             Me.Top = value + Owner.Top
@@ -199,8 +183,7 @@ Public Class myFormViewer
     ''' </summary>
     Private ReadOnly Property RangeLeft() As Integer
         Get
-            _RangeLeft = Me.Right - Owner.Left
-            Return _RangeLeft
+            Return Me.Right - Owner.Left
         End Get
     End Property
 
@@ -211,8 +194,7 @@ Public Class myFormViewer
     ''' </summary>
     Private ReadOnly Property RangeRight() As Integer
         Get
-            _RangeRight = Me.Left - Owner.Right
-            Return _RangeRight
+            Return Me.Left - Owner.Right
         End Get
     End Property
 
@@ -221,8 +203,7 @@ Public Class myFormViewer
     ''' </summary>
     Private ReadOnly Property RangeTop() As Integer
         Get
-            _RangeTop = Me.Bottom - Owner.Top
-            Return _RangeTop
+            Return Me.Bottom - Owner.Top
         End Get
     End Property
 
@@ -231,8 +212,7 @@ Public Class myFormViewer
     ''' </summary>
     Private ReadOnly Property RangeBottom() As Integer
         Get
-            _RangeBottom = Me.Top - Owner.Bottom
-            Return _RangeBottom
+            Return Me.Top - Owner.Bottom
         End Get
     End Property
 
@@ -569,7 +549,7 @@ Public Class myFormViewer
         And Not AttachBottomLeft _
         And Not AttachBottomRight _
         And Not AttachBottomFree _
-            Then Return True
+            Then Return True Else Return False
         End Get
         Set(ByVal value As Boolean)
             ' The assigned value is ignored. It acts only when PositionAbs is False, and then
@@ -1076,7 +1056,6 @@ Public Class myFormViewer
             ' afterwards.
             CType(sender, Control).Capture = False
             Dim pc As Point = Cursor.Position
-            Dim pf As Point = Me.PointToClient(pc)
             ' The cursor position is passed in screen coordinates.
             myFormMain.myFormViewer_RightMouseButton(pc)
         End If
