@@ -70,7 +70,7 @@ Public Class myFormMain
 
     'Flag
     Dim myUpDownState As Boolean = False
-    Dim myFormViewerMoving As New Boolean
+    Dim myFormViewerMoving As Boolean
     Dim myConnectProcessing As Boolean = False
     Dim myTimerContinue As Boolean = False
 
@@ -1644,16 +1644,16 @@ READ_RETRY_poin_2:
     End Sub
     <System.Security.Permissions.SecurityPermission(System.Security.Permissions.SecurityAction.Demand, Flags:=System.Security.Permissions.SecurityPermissionFlag.UnmanagedCode)> _
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        ' WM_MOVING (0x0214) and WM_SIZING (0x0216) are raised while the window is dragged. LParam
-        ' points to the window's RECT.
-        Const WM_MOVING As Integer = 532&   'Moving
-        Const WM_SIZING As Integer = 534&   'Sizing
+        ' WM_MOVING and WM_SIZING are raised while the window is dragged. LParam points to the
+        ' window's RECT.
+        Const WM_MOVING As Integer = &H214   'Moving
+        Const WM_SIZING As Integer = &H216   'Sizing
 
         Select Case m.Msg
             Case WM_MOVING
                 ' RECT holds left, top, right and bottom, which land in X, Y, Width and Height of
                 ' the Rectangle. The subtraction turns right and bottom into width and height.
-                Dim area As Rectangle = DirectCast(Runtime.InteropServices.Marshal.PtrToStructure(m.LParam, GetType(Rectangle)), Global.System.Drawing.Rectangle)
+                Dim area As Rectangle = DirectCast(Runtime.InteropServices.Marshal.PtrToStructure(m.LParam, GetType(Rectangle)), Rectangle)
                 area.Width = area.Width - area.Left
                 area.Height = area.Height - area.Top
                 ' The viewer follows live only when viewer refresh is "ON" and a move or resize
@@ -1663,7 +1663,7 @@ READ_RETRY_poin_2:
                     ViewerDisplayRefresh()
                 End If
             Case WM_SIZING
-                Dim area As Rectangle = DirectCast(Runtime.InteropServices.Marshal.PtrToStructure(m.LParam, GetType(Rectangle)), Global.System.Drawing.Rectangle)
+                Dim area As Rectangle = DirectCast(Runtime.InteropServices.Marshal.PtrToStructure(m.LParam, GetType(Rectangle)), Rectangle)
                 area.Width = area.Width - area.Left
                 area.Height = area.Height - area.Top
                 If myXmlViewerRefresh = "ON" And myFormViewerMoving = True Then
@@ -1780,7 +1780,7 @@ READ_RETRY_poin_2:
                     myFontSize = myFontSize - 1
                 End If
             End If
-            myListBox_FileList.Font = New System.Drawing.Font(myListBox_FileList.Font.Name, CType(myFontSize, Single), System.Drawing.FontStyle.Regular)
+            myListBox_FileList.Font = New System.Drawing.Font(myListBox_FileList.Font.Name, myFontSize, System.Drawing.FontStyle.Regular)
         End If
 
     End Sub
