@@ -655,7 +655,6 @@ Public Class myFormMain
         Dim myProgress As Integer
         Dim myUnitLower As String
         Dim myByte_Read() As Byte
-        Dim myByte_Skip() As Byte
         Dim myByte_size As Integer
         Dim myByte_unit As Integer
 
@@ -663,10 +662,9 @@ Public Class myFormMain
         '// Initialization
         '// ------------------------------------------------------------
         myByte_size = 10240000
-        ' ReDim takes an upper bound, so each buffer holds myByte_size + 1 bytes, and reads never
-        ' ask for more than myByte_size. myByte_Skip is never filled, so it stays all zeros.
+        ' ReDim takes an upper bound, so the buffer holds myByte_size + 1 bytes, and reads never
+        ' ask for more than myByte_size.
         ReDim myByte_Read(myByte_size)
-        ReDim myByte_Skip(myByte_size)
 
         '// *** Reserved item ***  -----------------------------------------------------------------------
 
@@ -685,23 +683,9 @@ Public Class myFormMain
                     While True
 
                         '// Read a file Byte
-READ_RETRY_poin_1:
-                        Try
-                            n_r = fs_r.Read(myByte_Read, 0, myByte_size)
-                        Catch
-                            ' A failed read is passed on: the caller deletes the partial file and
-                            ' reports the error, so no file with missing bytes is reported as
-                            ' joined. The zero-filling skip below is not reached.
-                            Throw
-                            If fs_r.Length - fs_r.Position < myByte_size Then
-                                n_r = (fs_r.Length - fs_r.Position)
-                            Else
-                                n_r = myByte_size
-                            End If
-                            fs_r.Seek(n_r, IO.SeekOrigin.Current)
-                            fs_w.Write(myByte_Skip, 0, n_r)
-                            GoTo READ_RETRY_poin_1          '// skip-processing
-                        End Try
+                        ' A failed read throws to the caller, which deletes the partial file and
+                        ' reports the error, so no file with missing bytes is reported as joined.
+                        n_r = fs_r.Read(myByte_Read, 0, myByte_size)
                         ' Read returns 0 only at the end of the source, which finishes this file.
                         If n_r = 0 Then Exit While
 
@@ -739,21 +723,7 @@ READ_RETRY_poin_1:
                     While True
 
                         '// Read a file Byte
-READ_RETRY_poin_2:
-                        Try
-                            n_r = fs_r.Read(myByte_Read, 0, myByte_size)
-                        Catch
-                            ' Passed on, as in the new-file branch above.
-                            Throw
-                            If fs_r.Length - fs_r.Position < myByte_size Then
-                                n_r = (fs_r.Length - fs_r.Position)
-                            Else
-                                n_r = myByte_size
-                            End If
-                            fs_r.Seek(n_r, IO.SeekOrigin.Current)  '// skip
-                            fs_w.Write(myByte_Skip, 0, n_r)
-                            GoTo READ_RETRY_poin_2          '// skip-processing
-                        End Try
+                        n_r = fs_r.Read(myByte_Read, 0, myByte_size)
                         If n_r = 0 Then Exit While
 
                         '// Write a file Byte
